@@ -56,19 +56,22 @@ Public Class frmMain
                 Else
                     If unpackOK = True Then
                         ErrorBox("Kan niet installeren: kon bestand niet uitpakken.")
+                        Exit Sub
                     Else
                         ErrorBox("De Sepa service client was al geinstalleerd, maar kon niet bijgewerkt worden.")
                     End If
                 End If
             Else
                 ErrorBox("Kan niet installeren: map '" & installFolder & "Sepa service' is niet toegankelijk")
+                Exit Sub
             End If
         Else
             ErrorBox("Kan niet installeren: map '" & installFolder & "' is niet toegankelijk")
+            Exit Sub
         End If
 
-        ' Starting the client and creating the shortcuts run whatever the outcome above, so they
-        ' assume the exe is already at this path.
+        ' Starting the client and creating the shortcuts are only reached when the exe is at this
+        ' path: installed now, or already there when an update failed.
         applicationFolder = installFolder & "Sepa service\Sepa service Client\SepaService.exe"
         Try
             ' Quotes are needed because the path contains spaces, and Shell would otherwise cut

@@ -75,4 +75,20 @@ Public Class ProgramTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub OkWhereFolderIsNotAccessibleMakesNoShortcut()
+        Dim installed As String = Path.GetDirectoryName(Path.GetDirectoryName(ClientExe))
+        Dim shortcut As String = Environment.GetFolderPath(Environment.SpecialFolder.Startup) & "\SepaService.lnk"
+        File.WriteAllText(installed, "")
+        Try
+            Dim messages As List(Of String) = RunProgram(Sub(form) form.bntOK.PerformClick())
+
+            Assert.StartsWith("Kan niet installeren: map", Assert.Single(messages))
+            Assert.False(File.Exists(shortcut))
+        Finally
+            File.Delete(installed)
+            File.Delete(shortcut)
+        End Try
+    End Sub
+
 End Class
