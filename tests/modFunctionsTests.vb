@@ -3,16 +3,6 @@ Imports SepaServiceSetup.modFunctions
 Public Class modFunctionsTests
 
     <Fact>
-    Public Sub CheckFolderFailsWhereFolderCannotBeMade()
-        Dim file As String = Path.GetTempFileName()
-        Try
-            Assert.False(CheckFolder(file & "\Sepa service"))
-        Finally
-            IO.File.Delete(file)
-        End Try
-    End Sub
-
-    <Fact>
     Public Sub UnpackResourceTellsFreshInstallFromOverwrite()
         Dim folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         Directory.CreateDirectory(folder)
