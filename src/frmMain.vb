@@ -85,18 +85,18 @@ Public Class frmMain
 
         'desktop snelkoppeling
         desktopFolder = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
-        CreateShotcut(installFolder & "Sepa service\Sepa service Client\SepaService.exe", desktopFolder & "\SepaService.lnk")
+        CreateShortcut(installFolder & "Sepa service\Sepa service Client\SepaService.exe", desktopFolder & "\SepaService.lnk")
         'startmap snelkoppeling
         startupFolder = Environment.GetFolderPath(Environment.SpecialFolder.Startup)
         ' A shortcut in the Startup folder starts the client at every logon of this user.
-        CreateShotcut(installFolder & "Sepa service\Sepa service Client\SepaService.exe", startupFolder & "\SepaService.lnk")
+        CreateShortcut(installFolder & "Sepa service\Sepa service Client\SepaService.exe", startupFolder & "\SepaService.lnk")
 
         'sluiten
         ApplicationExit()
 
     End Sub
 
-    Private Sub CreateShotcut(ByVal executablePath As String, ByVal shortcutPath As String)
+    Private Sub CreateShortcut(ByVal executablePath As String, ByVal shortcutPath As String)
         Dim workingDirectory As String = GetFilePathFolder(executablePath)
         Trunc(workingDirectory, "\")
 
