@@ -39,22 +39,20 @@ Public Class frmMain
         ' A trailing backslash is ensured so that plain concatenation gives valid paths.
         If Strings.Right(installFolder, 1) <> "\" Then installFolder = installFolder & "\"
 
-        Dim unpackOK As Boolean
+        Dim freshInstall As Boolean
 
         'basis map
         If CheckFolder(installFolder & "Sepa service") = True Then
             'programma map
             If CheckFolder(installFolder & "Sepa service\Sepa service Client") = True Then
-                If UnpackResource("SepaService.exe", installFolder & "Sepa service\Sepa service Client", "SepaService.exe", unpackOK) = True Then
-                    ' The code reads True here as a fresh install and False as an existing client
-                    ' that was overwritten.
-                    If unpackOK = True Then
+                If UnpackResource("SepaService.exe", installFolder & "Sepa service\Sepa service Client", "SepaService.exe", freshInstall) = True Then
+                    If freshInstall = True Then
                         InfoBox("Installatie voltooid." & vbCrLf & "De instellingen zijn toegankelijk via de windows taakbalk.")
                     Else
                         InfoBox("De Sepa service client was al geinstalleerd en is nu bijgewerkt." & vbCrLf & "De instellingen zijn toegankelijk via de windows taakbalk.")
                     End If
                 Else
-                    If unpackOK = True Then
+                    If freshInstall = True Then
                         ErrorBox("Kan niet installeren: kon bestand niet uitpakken.")
                         Exit Sub
                     Else

@@ -14,10 +14,9 @@ Module modFunctions
 
     End Function
 
-    Function UnpackResource(ByVal resourceName As String, ByVal folder As String, ByVal fileName As String, ByRef unpackOK As Boolean) As Boolean
-        ' unpackOK tells a fresh install (True) from an existing file that is overwritten (False).
+    Function UnpackResource(ByVal resourceName As String, ByVal folder As String, ByVal fileName As String, ByRef freshInstall As Boolean) As Boolean
         Dim filePath As String = folder & "\" & fileName
-        unpackOK = Not File.Exists(filePath)
+        freshInstall = Not File.Exists(filePath)
         Try
             Using resource As Stream = GetType(modFunctions).Assembly.GetManifestResourceStream(resourceName)
                 If resource Is Nothing Then Return False

@@ -7,15 +7,15 @@ Public Class modFunctionsTests
         Dim folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         Directory.CreateDirectory(folder)
         Try
-            Dim unpackOK As Boolean
-            Assert.True(UnpackResource("SepaService.exe", folder, "SepaService.exe", unpackOK))
-            Assert.True(unpackOK)
+            Dim freshInstall As Boolean
+            Assert.True(UnpackResource("SepaService.exe", folder, "SepaService.exe", freshInstall))
+            Assert.True(freshInstall)
             Assert.True(File.ReadAllBytes(Path.Combine(folder, "SepaService.exe")).Length > 0)
 
-            Assert.True(UnpackResource("SepaService.exe", folder, "SepaService.exe", unpackOK))
-            Assert.False(unpackOK)
+            Assert.True(UnpackResource("SepaService.exe", folder, "SepaService.exe", freshInstall))
+            Assert.False(freshInstall)
 
-            Assert.False(UnpackResource("Missing.exe", folder, "Missing.exe", unpackOK))
+            Assert.False(UnpackResource("Missing.exe", folder, "Missing.exe", freshInstall))
             Assert.False(File.Exists(Path.Combine(folder, "Missing.exe")))
         Finally
             Directory.Delete(folder, True)
