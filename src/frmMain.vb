@@ -17,8 +17,8 @@ Public Class frmMain
         Me.bntOK.Enabled = False
         Me.btnCancel.Enabled = False
 
-        Dim installfolder As String = ""
-        Me.InstallSepaServiceClient(installfolder)
+        Dim applicationPath As String = ""
+        Me.InstallSepaServiceClient(applicationPath)
 
         Me.ApplicationExit()
 
@@ -30,7 +30,7 @@ Public Class frmMain
 
     End Sub
 
-    Private Sub InstallSepaServiceClient(ByRef applicationFolder As String)
+    Private Sub InstallSepaServiceClient(ByRef applicationPath As String)
 
         Dim desktopFolder As String  'vb folderspec constants niet bruikbaar voor desktop
         Dim startupFolder As String  'idem
@@ -70,14 +70,13 @@ Public Class frmMain
 
         ' Starting the client and creating the shortcuts are only reached when the exe is at this
         ' path: installed now, or already there when an update failed.
-        applicationFolder = installFolder & "Sepa service\Sepa service Client\SepaService.exe"
+        applicationPath = installFolder & "Sepa service\Sepa service Client\SepaService.exe"
         Try
             ' Quotes are needed because the path contains spaces, and Shell would otherwise cut
             ' the command at the first space, e.g. at "C:\Program".
-            Dim Call_Program As String = Chr(34) & applicationFolder & Chr(34)
-            ' Style 1 shows the window with focus. Shell does not wait for the client, and any
+            ' NormalFocus shows the window with focus. Shell does not wait for the client, and any
             ' launch error is ignored.
-            Shell(Call_Program, 1)
+            Shell(ControlChars.Quote & applicationPath & ControlChars.Quote, AppWinStyle.NormalFocus)
         Catch Ex As Exception
         End Try
 

@@ -5,7 +5,7 @@
 Module ShellStandIn
 
     Function Shell(ByVal pathName As String, ByVal style As AppWinStyle) As Integer
-        Dim start As New Diagnostics.ProcessStartInfo(pathName.Trim(Chr(34)))
+        Dim start As New Diagnostics.ProcessStartInfo(pathName.Trim(ControlChars.Quote))
         start.UseShellExecute = True
         Return Diagnostics.Process.Start(start).Id
     End Function
