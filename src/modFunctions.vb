@@ -1,6 +1,3 @@
-Imports System.IO
-
-
 Module modFunctions
 
     Function CheckFolder(ByVal folder As String) As Boolean

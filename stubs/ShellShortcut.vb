@@ -1,7 +1,6 @@
 ' Stand-in for the ShellShortcut class with which the setup makes its shortcuts. The original wraps
 ' the Windows shell's COM, which is not here; this one has only the members that CreateShortcut
 ' calls, and Save writes the shell link (.lnk) file itself, as the MS-SHLLINK format lays it out.
-Imports System.IO
 Imports System.Text
 
 Namespace Global.MSjogren.Samples.ShellLink.VB
